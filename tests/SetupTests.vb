@@ -7,7 +7,7 @@ Public Class SetupTests
                        FreshSettings()
                        SetCard(0, "00000 0 0")
                        SetCard(1, Nothing)
-                       Dim boxes As New MessageBoxes()
+                       Dim boxes As New Answers()
                        Dim setup As New frmSetup
                        setup.Show()
 
@@ -20,6 +20,69 @@ Public Class SetupTests
                        setup.cmdTestCard.PerformClick()
                        Assert.Equal(Color.Red, setup.cmdTestCard.BackColor)
                        Assert.Equal({"No interface card found"}, boxes.Captions)
+                   End Sub)
+    End Sub
+End Class
+
+Public Class AccountTests
+
+    <Fact>
+    Public Sub AccountTestAsksTheServiceOnlyForAValidAccountAndEndsAfterSixFailures()
+        OnUiThread(Sub()
+                       FreshSettings()
+                       Service("/mode?code=10")
+                       Dim answers As New Answers()
+                       Dim setup As New frmSetup
+                       setup.Show()
+                       For Each account As String() In {({"bob", "secret123"}), ({"alice2", "secret123"}), ({"alice", "short"})}
+                           setup.inpAccount.Text = account(0)
+                           setup.inpPassword.Text = account(1)
+                           setup.cmdTestAccount.PerformClick()
+                           Assert.False(setup.BackgroundWorker1.IsBusy)
+                       Next
+                       Assert.Empty(answers.Captions)
+
+                       setup.inpPassword.Text = "secret123"
+                       setup.cmdTestAccount.PerformClick()
+                       WaitFor(Function() Not setup.BackgroundWorker1.IsBusy)
+                       Assert.Equal(Color.Green, setup.cmdTestAccount.BackColor)
+                       setup.inpAccount.Text = "alicia"
+                       Assert.Equal(Color.Red, setup.cmdTestAccount.BackColor)
+
+                       For attempt As Integer = 1 To 6
+                           setup.cmdTestAccount.PerformClick()
+                           WaitFor(Function() Not setup.BackgroundWorker1.IsBusy)
+                           Assert.Equal(Color.Red, setup.cmdTestAccount.BackColor)
+                       Next
+                       Assert.Equal(6, answers.Captions.FindAll(Function(c) c = "Account Test Failed").Count)
+                       Assert.Equal("Too many attempts", answers.Captions(6))
+                       Assert.True(setup.IsDisposed)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OkRefusesUntilBothTestsPassThenSavesTheSettings()
+        OnUiThread(Sub()
+                       FreshSettings()
+                       SetCard(2, "00000 0 0")
+                       Service("/mode?code=10")
+                       Dim answers As New Answers()
+                       Dim setup As New frmSetup
+                       setup.Show()
+                       setup.inpAccount.Text = "alice"
+                       setup.inpPassword.Text = "secret123"
+                       setup.cmdOk.PerformClick()
+                       setup.cmdTestAccount.PerformClick()
+                       WaitFor(Function() Not setup.BackgroundWorker1.IsBusy)
+                       setup.cmdOk.PerformClick()
+                       Assert.Equal({"Account Test Failed", "Account Test Failed"}, answers.Captions)
+                       Assert.False(My.Settings.initialized)
+
+                       setup.cmbPorts.SelectedIndex = 2
+                       setup.cmdTestCard.PerformClick()
+                       setup.cmdOk.PerformClick()
+                       Assert.True(setup.IsDisposed)
+                       Assert.Equal({"alice", "secret123", "2", "True"}, {My.Settings.username, My.Settings.password, CStr(My.Settings.k8055), CStr(My.Settings.initialized)})
                    End Sub)
     End Sub
 End Class

@@ -7,19 +7,25 @@ Friend Module Ui
     Public ReadOnly Reports As New List(Of String) 'what the stand-in service printed
     Private server As Process
 
-    'runs a test on an STA thread of its own, as the forms need, and fails with what failed there
+    'runs a test on an STA thread of its own, as the forms need, closes its forms and fails with what failed there
     Sub OnUiThread(ByVal body As Action)
         Dim failure As Runtime.ExceptionServices.ExceptionDispatchInfo = Nothing
         Dim thread As New Threading.Thread(Sub()
+                                               WindowsFormsSynchronizationContext.AutoInstall = False
+                                               Threading.SynchronizationContext.SetSynchronizationContext(New ThreadContext())
                                                Try
                                                    body()
                                                Catch ex As Exception
                                                    failure = Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex)
                                                End Try
+                                               For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                                   form.Dispose()
+                                               Next
                                            End Sub)
         thread.SetApartmentState(Threading.ApartmentState.STA)
+        thread.IsBackground = True
         thread.Start()
-        thread.Join()
+        If Not thread.Join(60000) Then Throw New TimeoutException("the test's window waits for an answer")
         If failure IsNot Nothing Then failure.Throw()
     End Sub
 
@@ -52,12 +58,30 @@ Friend Module Ui
         If inputs Is Nothing Then IO.File.Delete(file) Else IO.File.WriteAllText(file, inputs)
     End Sub
 
+    'the main window, shown as at a start, with its card
+    Function ShowMain() As frmMain
+        Dim main As New frmMain
+        main.Show()
+        Return main
+    End Function
+
+    'the card that the main window drives
+    Function CardOf(ByVal main As frmMain) As K8055
+        Return GetType(frmMain).GetProperty("mycard", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(main)
+    End Function
+
+    'the next update at once, as the timer starts it when the minute is up, and the reply handled
+    Sub UpdateNow(ByVal main As frmMain)
+        GetType(frmMain).GetMethod("doUpdate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main, Nothing)
+        WaitFor(Function() Not main.bgWorker.IsBusy)
+    End Sub
+
     'a GET call on the stand-in service (started at the first call, knowing alice/secret123), to set what it answers
     Function Service(ByVal path As String) As String
         If server Is Nothing Then
             server = New Process()
             server.StartInfo = New ProcessStartInfo("mono", "server.exe " & Port & " alice:secret123") With {
-                .UseShellExecute = False, .RedirectStandardOutput = True}
+                .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
             AddHandler server.OutputDataReceived, Sub(sender, e)
                                                       SyncLock Reports
                                                           If e.Data IsNot Nothing Then Reports.Add(e.Data)
@@ -73,14 +97,32 @@ Friend Module Ui
     End Function
 End Module
 
-'answers the message boxes that the program shows with the button given, and keeps their captions
-Friend Class MessageBoxes
+'answers the message boxes that the program shows with the button given, and keeps their captions;
+'hands the setup dialog, when it opens, to the action given
+'hands the forms' background work back to the test's own thread (Mono's own context hands it to
+'the first thread that made a form)
+Friend Class ThreadContext
+    Inherits Threading.SynchronizationContext
+    Private ReadOnly target As New Control
+
+    Sub New()
+        target.CreateControl()
+    End Sub
+
+    Public Overrides Sub Post(ByVal work As Threading.SendOrPostCallback, ByVal state As Object)
+        target.BeginInvoke(work, state)
+    End Sub
+End Class
+
+Friend Class Answers
     Private WithEvents tmrAnswer As New Timer With {.Interval = 50}
     Public Answer As String
+    Public Setup As Action(Of frmSetup)
     Public ReadOnly Captions As New List(Of String)
 
-    Sub New(Optional ByVal answer As String = "OK")
+    Sub New(Optional ByVal answer As String = "OK", Optional ByVal setup As Action(Of frmSetup) = Nothing)
         Me.Answer = answer
+        Me.Setup = setup
         tmrAnswer.Start()
     End Sub
 
@@ -91,6 +133,11 @@ Friend Class MessageBoxes
                 For Each button As Control In box.Controls
                     If TypeOf button Is Button AndAlso button.Text.Replace("&", "") = Answer Then CType(button, Button).PerformClick()
                 Next
+                Exit For
+            ElseIf TypeOf box Is frmSetup And Setup IsNot Nothing Then
+                Dim action As Action(Of frmSetup) = Setup
+                Setup = Nothing
+                action(box)
                 Exit For
             End If
         Next
