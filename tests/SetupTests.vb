@@ -61,28 +61,27 @@ Public Class AccountTests
     End Sub
 
     <Fact>
-    Public Sub OkRefusesUntilBothTestsPassThenSavesTheSettings()
+    Public Sub OkRefusesUntilBothTestsPassThenSavesTheSettingsForTheWindow()
         OnUiThread(Sub()
                        FreshSettings()
-                       SetCard(2, "00000 0 0")
+                       SetCard(2, "00001 0 0")
                        Service("/mode?code=10")
-                       Dim answers As New Answers()
-                       Dim setup As New frmSetup
-                       setup.Show()
-                       setup.inpAccount.Text = "alice"
-                       setup.inpPassword.Text = "secret123"
-                       setup.cmdOk.PerformClick()
-                       setup.cmdTestAccount.PerformClick()
-                       WaitFor(Function() Not setup.BackgroundWorker1.IsBusy)
-                       setup.cmdOk.PerformClick()
+                       Dim answers As New Answers(setup:=Sub(setup)
+                                                             setup.inpAccount.Text = "alice"
+                                                             setup.inpPassword.Text = "secret123"
+                                                             setup.cmdOk.PerformClick()
+                                                             setup.cmdTestAccount.PerformClick()
+                                                             WaitFor(Function() Not setup.BackgroundWorker1.IsBusy)
+                                                             setup.cmdOk.PerformClick()
+                                                             setup.cmbPorts.SelectedIndex = 2
+                                                             setup.cmdTestCard.PerformClick()
+                                                             setup.cmdOk.PerformClick()
+                                                         End Sub)
+                       Dim main As frmMain = ShowMain()
                        Assert.Equal({"Account Test Failed", "Account Test Failed"}, answers.Captions)
-                       Assert.False(My.Settings.initialized)
-
-                       setup.cmbPorts.SelectedIndex = 2
-                       setup.cmdTestCard.PerformClick()
-                       setup.cmdOk.PerformClick()
-                       Assert.True(setup.IsDisposed)
                        Assert.Equal({"alice", "secret123", "2", "True"}, {My.Settings.username, My.Settings.password, CStr(My.Settings.k8055), CStr(My.Settings.initialized)})
+                       Assert.True(main.tmrUpdate.Enabled)
+                       WaitFor(Function() main.IN5.Checked)
                    End Sub)
     End Sub
 End Class

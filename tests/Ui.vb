@@ -137,7 +137,7 @@ Friend Class Answers
             ElseIf TypeOf box Is frmSetup And Setup IsNot Nothing Then
                 Dim action As Action(Of frmSetup) = Setup
                 Setup = Nothing
-                action(box)
+                box.BeginInvoke(action, box) 'out of the tick, so that the answers go on
                 Exit For
             End If
         Next
