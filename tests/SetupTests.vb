@@ -22,9 +22,6 @@ Public Class SetupTests
                        Assert.Equal({"No interface card found"}, boxes.Captions)
                    End Sub)
     End Sub
-End Class
-
-Public Class AccountTests
 
     <Fact>
     Public Sub AccountTestAsksTheServiceOnlyForAValidAccountAndEndsAfterSixFailures()

@@ -97,8 +97,6 @@ Friend Module Ui
     End Function
 End Module
 
-'answers the message boxes that the program shows with the button given, and keeps their captions;
-'hands the setup dialog, when it opens, to the action given
 'hands the forms' background work back to the test's own thread (Mono's own context hands it to
 'the first thread that made a form)
 Friend Class ThreadContext
@@ -114,6 +112,8 @@ Friend Class ThreadContext
     End Sub
 End Class
 
+'answers the message boxes that the program shows with the button given, and keeps their captions;
+'hands the setup dialog, when it opens, to the action given
 Friend Class Answers
     Private WithEvents tmrAnswer As New Timer With {.Interval = 50}
     Public Answer As String
