@@ -9,7 +9,6 @@
 '  /set?usr=U&channels=10100000           the outputs that account's card should take
 '  /version?v=2                           the version that the replies carry (1 at start)
 '  /mode?code=20|30|10                    terminate, service down, or back to normal
-Imports System.Collections.Generic
 Imports System.Net
 
 Module Server
