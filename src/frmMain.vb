@@ -33,6 +33,7 @@ Public Class frmMain
         If My.Settings.remote_shutdown = True Then
             MsgBox("The service is terminated! Contact service@service-host.example for more information.", MsgBoxStyle.Information, "Service Terminated")
             Application.Exit()
+            Exit Sub
         End If
 
         'check if settings are completed
@@ -44,6 +45,7 @@ Public Class frmMain
                 tmrUpdate.Enabled = True
             Else
                 Application.Exit()
+                Exit Sub
             End If
         Else
             initCard()
@@ -201,8 +203,9 @@ Public Class frmMain
     '+++ update in background
     Private Sub bgWorker_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgWorker.DoWork
         Try
-            Dim client As New WebClient()
-            response = client.DownloadString(updateString)
+            Using client As New WebClient()
+                response = client.DownloadString(updateString)
+            End Using
         Catch ex As Exception
             response = "-1"
         End Try
@@ -277,6 +280,7 @@ Public Class frmMain
                 addToListbox("Terminat command received: CLEARING OUTPUTS!")
                 mycard.clearAllDigtalOutputs()
                 MsgBox("This service is terminated! Contact admin@service-host.example for more information.", MsgBoxStyle.Information, "Service Terminated")
+                tmrUpdate.Enabled = False
 
             Case "30" 'SERVICE_DOWN
                 addToListbox("Service down: CLEARING OUTPUTS!")

@@ -69,6 +69,8 @@ Public Class frmSetup
     End Sub
 
     Private Sub cmdTestAccount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdTestAccount.Click
+        'a test is still running: it keeps its account
+        If BackgroundWorker1.IsBusy Then Exit Sub
 
         Dim fault As Boolean = False
 
@@ -103,18 +105,19 @@ Public Class frmSetup
 
         Try
             'Create a new WebClient instance.
-            Dim myWebClient As New WebClient()
+            Using myWebClient As New WebClient()
 
-            Dim myStringWebResource As String = Nothing
+                Dim myStringWebResource As String = Nothing
 
-            ' Download the Web resource and save it into a data buffer.
-            myStringWebResource = myWebClient.DownloadString(url)
+                ' Download the Web resource and save it into a data buffer.
+                myStringWebResource = myWebClient.DownloadString(url)
 
-            If (InStr(myStringWebResource, "OK") > 0) Then
-                testAccount = True
-            Else
-                testAccount = False
-            End If
+                If (InStr(myStringWebResource, "OK") > 0) Then
+                    testAccount = True
+                Else
+                    testAccount = False
+                End If
+            End Using
         Catch ex As Exception
             testAccount = False
         End Try
@@ -122,7 +125,9 @@ Public Class frmSetup
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
-        If testAccount Then
+        If accountToTest <> inpAccount.Text Or passwordToTest <> inpPassword.Text Then
+            testAccount = False 'edited during the test: what the boxes hold is not tested
+        ElseIf testAccount Then
             cmdTestAccount.BackColor = Color.Green
         Else
             cmdTestAccount.BackColor = Color.Red

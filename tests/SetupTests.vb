@@ -41,6 +41,7 @@ Public Class SetupTests
 
                        setup.inpPassword.Text = "secret123"
                        setup.cmdTestAccount.PerformClick()
+                       setup.cmdTestAccount.PerformClick() 'again while the service has not answered yet
                        WaitFor(Function() Not setup.BackgroundWorker1.IsBusy)
                        Assert.Equal(Color.Green, setup.cmdTestAccount.BackColor)
                        setup.inpAccount.Text = "alicia"

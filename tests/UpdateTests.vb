@@ -56,7 +56,7 @@ Public Class UpdateTests
                        For Each reply As String() In {
                                ({"/version?v=2", "Wrong program version", "False"}),
                                ({"/mode?code=30", "Service Temporary Down", "False"}),
-                               ({"/mode?code=20", "Service Terminated", "True"})}
+                               ({"/mode?code=20", "Service Terminated", "False"})}
                            Service("/version?v=1")
                            Service(reply(0))
                            main.tmrUpdate.Enabled = True
