@@ -214,7 +214,7 @@ Public Class frmMain
 
     Private Sub bgWorker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgWorker.RunWorkerCompleted
         Dim ResArray() As String = response.Split(New Char() {" "c})
-        Dim voltage As String
+        Dim version As String
         Dim channels As String
 
         'check response: first number is the code
@@ -229,8 +229,8 @@ Public Class frmMain
                 'we can assume the format is good, else we wouldn't have got this far
 
                 'test whether we have the right version
-                voltage = ResArray(1)
-                If CDbl(voltage) <> APPLICATION_VERSION Then
+                version = ResArray(1)
+                If CDbl(version) <> APPLICATION_VERSION Then
                     'terminate everything
                     MsgBox("You have the wrong version of this program. Please download the latest version! Downloading will be stopped...", MsgBoxStyle.Critical, "Wrong program version")
                     tmrUpdate.Enabled = False
